@@ -1,0 +1,302 @@
+Public Class Morse
+    Public a As Dictionary(Of Integer, String)
+    Public MorseText As String
+    Public DotTime As Integer
+    Public Frequency As Integer
+    Public Volume As Integer
+    Public Counter As Integer = 0
+    Public SP As New System.Media.SoundPlayer()
+
+    Private Sub Morse_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The ValueChanged handlers fire only on changes, so the starting values are read here.
+        DotTime = CInt(numDotTime.Value)
+        Frequency = CInt(numFreq.Value)
+        Volume = CInt(numVolume.Value)
+        ' Keys are character codes. Add throws on a duplicate, so each code may appear once.
+        a = New Dictionary(Of Integer, String)()
+        a.Add(48, "-----")
+        a.Add(49, ".----")
+        a.Add(50, "..---")
+        a.Add(51, "...--")
+        a.Add(52, "....-")
+        a.Add(53, ".....")
+        a.Add(54, "-....")
+        a.Add(55, "--...")
+        a.Add(56, "---..")
+        a.Add(57, "----.")
+        a.Add(65, ".-")
+        a.Add(66, "-...")
+        a.Add(67, "-.-.")
+        a.Add(68, "-..")
+        a.Add(69, ".")
+        a.Add(70, "..-.")
+        a.Add(71, "--.")
+        a.Add(72, "....")
+        a.Add(73, "..")
+        a.Add(74, ".---")
+        a.Add(75, "-.-")
+        a.Add(76, ".-..")
+        a.Add(77, "--")
+        a.Add(78, "-.")
+        a.Add(79, "---")
+        a.Add(80, ".--.")
+        a.Add(81, "--.-")
+        a.Add(82, ".-.")
+        a.Add(83, "...")
+        a.Add(84, "-")
+        a.Add(85, "..-")
+        a.Add(86, "...-")
+        a.Add(87, ".--")
+        a.Add(88, "-..-")
+        a.Add(89, "-.--")
+        a.Add(90, "--..")
+        a.Add(97, ".-")
+        a.Add(98, "-...")
+        a.Add(99, "-.-.")
+        a.Add(100, "-..")
+        a.Add(101, ".")
+        a.Add(102, "..-.")
+        a.Add(103, "--.")
+        a.Add(104, "....")
+        a.Add(105, "..")
+        a.Add(106, ".---")
+        a.Add(107, "-.-")
+        a.Add(108, ".-..")
+        a.Add(109, "--")
+        a.Add(110, "-.")
+        a.Add(111, "---")
+        a.Add(112, ".--.")
+        a.Add(113, "--.-")
+        a.Add(114, ".-.")
+        a.Add(115, "...")
+        a.Add(116, "-")
+        a.Add(117, "..-")
+        a.Add(118, "...-")
+        a.Add(119, ".--")
+        a.Add(120, "-..-")
+        a.Add(121, "-.--")
+        a.Add(122, "--..")
+
+        a.Add(46, ".-.-.-")
+        a.Add(44, "--..--")
+        a.Add(63, "..--..")
+        a.Add(39, ".----.")
+        a.Add(33, "-.-.--")
+        a.Add(47, "-..-.")
+        a.Add(40, "-.--.")
+        a.Add(41, "-.--.-")
+        a.Add(38, ".-...")
+        a.Add(58, "---...")
+        a.Add(59, "-.-.-.")
+        a.Add(61, "-...-")
+        a.Add(43, ".-.-.")
+        a.Add(45, "-....-")
+        a.Add(95, "..--.-")
+        a.Add(34, ".-..-.")
+        a.Add(36, "...-..-")
+        a.Add(64, ".--.-.")
+        a.Add(32, " ")
+        a.Add(10, ControlChars.CrLf)
+        a.Add(13, ControlChars.CrLf)
+
+    End Sub
+
+    'Numeric Up Down Value Changed
+    Private Sub numFreq_ValueChanged(sender As Object, e As EventArgs) Handles numFreq.ValueChanged
+        Frequency = CInt(numFreq.Value)
+    End Sub
+
+    Private Sub numTime_ValueChanged(sender As Object, e As EventArgs) Handles numDotTime.ValueChanged
+        DotTime = CInt(numDotTime.Value)
+    End Sub
+
+    Private Sub numVolume_ValueChanged(sender As Object, e As EventArgs) Handles numVolume.ValueChanged
+        Volume = CInt(numVolume.Value)
+    End Sub
+
+    'Convert Text to Morse Code
+    Private Sub btnConvert_Click(sender As Object, e As EventArgs) Handles btnConvert.Click
+        txtMorse.Text = Convert(txtText.Text)
+    End Sub
+
+    'Button Play Sound
+    Private Sub Play_Click(sender As Object, e As EventArgs) Handles btnPlay.Click
+        If MorseText Is Nothing Then
+            MessageBox.Show("Please Convert Text", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            ' After Pause, a run that is still winding down keeps CancellationPending set, so this
+            ' click is ignored.
+            If PlaySound.CancellationPending = False Then
+                btnPause.Enabled = True
+                btnStop.Enabled = True
+                btnPlay.Enabled = False
+                PlaySound.RunWorkerAsync()
+            End If
+        End If
+    End Sub
+
+    'Button Pause Sound
+    Private Sub btnPause_Click(sender As Object, e As EventArgs) Handles btnPause.Click
+        btnPlay.Enabled = True
+        btnPause.Enabled = False
+        btnStop.Enabled = True
+        PlaySound.CancelAsync()
+    End Sub
+
+    'Button Stop Sound
+    Private Sub btnStop_Click(sender As Object, e As EventArgs) Handles btnStop.Click
+        btnPause.Enabled = False
+        btnStop.Enabled = False
+        btnPlay.Enabled = True
+        PlaySound.CancelAsync()
+        Counter = 0
+    End Sub
+
+    'Sound Background Thread
+    Private Sub PlaySound_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles PlaySound.DoWork
+        Dim i As Integer
+        For i = Counter To MorseText.Length - 1
+            If PlaySound.CancellationPending = False Then
+                ' Counter moves past the symbol before it plays. A pause during a symbol therefore
+                ' resumes at the next one.
+                Counter += 1
+                Select Case MorseText(i)
+                    Case "."
+                        Beep(Volume * 10, Frequency, DotTime)
+                        ' Every dot and dash is followed by one dot of silence. "/" and " " add 3
+                        ' and 7 dots on top of it.
+                        Sleep(DotTime)
+                    Case "-"
+                        Beep(Volume * 10, Frequency, DotTime * 3)
+                        Sleep(DotTime)
+                    Case "/"
+                        Sleep(DotTime * 3)
+                    Case " "
+                        Sleep(DotTime * 7)
+                End Select
+            Else
+                e.Cancel = True
+                Exit For
+            End If
+        Next
+    End Sub
+
+    'Reset Button Status
+    Private Sub PlaySound_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles PlaySound.RunWorkerCompleted
+        btnPause.Enabled = False
+        btnStop.Enabled = False
+        btnPlay.Enabled = True
+
+        ' Only a natural finish rewinds. A cancelled run keeps Counter so Pause can resume.
+        If e.Cancelled = False Then
+            Counter = 0
+        End If
+
+        If cbLoop.Checked = True AndAlso e.Cancelled = False Then
+            ' This handler runs on the UI thread, so the form is blocked for this one-second gap
+            ' between loops.
+            System.Threading.Thread.Sleep(1000)
+            btnPause.Enabled = True
+            btnStop.Enabled = True
+            btnPlay.Enabled = False
+            PlaySound.RunWorkerAsync()
+        End If
+    End Sub
+
+    'Function convert text to Morse Code
+    Private Function Convert(text As String) As String
+        Dim Morse As String = ""
+        Dim Letter As Integer
+        Dim Character As Char
+        For Each Character In text
+            Try
+                If CStr(Character) = " " Then
+                    ' The trailing letter separator is dropped so that a word gap is only " ".
+                    Dim remov() As Char = "/"
+                    Morse = Morse.TrimEnd(remov)
+                    Morse &= " "
+                Else
+                    Morse &= a( _
+                    Asc(Character))
+                    Morse &= "/"
+                End If
+
+            Catch ex As Exception
+                ' A character with no entry in a ends conversion. MorseText then keeps its earlier
+                ' value.
+                MessageBox.Show("Invalid Input!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return ""
+            End Try
+        Next
+        Dim remo() As Char = "/"
+        Morse = Morse.TrimEnd(remo)
+        MorseText = Morse
+        ' MorseText keeps the compact form for playback. For example, "HI YO" is stored as
+        ' "..../.. -.--/---", and only the displayed text gets wider gaps.
+        Morse = Morse.Replace(" ", "    ")
+        Morse = Morse.Replace("/", " / ")
+        Return Morse
+    End Function
+
+    'Function Play Beep Sound
+    Private Sub Beep(Amplitude As Integer, Frequency As Integer, Duration As Integer)
+        ' Amplitude is Volume*10, so 0..1000. For example, 500 gives a peak of 16383 and 1000
+        ' gives 32767, the Short maximum. Volume 0 gives a constant -1, which is silent.
+        Dim audio As Double = Amplitude * 32768.0 / 1000 - 1
+        Dim twopi As Double = 2 * Math.PI
+        ' This is the phase step per sample. At 600 Hz it is about 0.0855 rad.
+        Dim t As Double = twopi * Frequency / 44100
+        Dim x As Integer
+        ' This gives 44.1 samples per ms. For example, Duration 60 gives 2646 samples, and
+        ' chunkSize is then 10584 bytes.
+        Dim samples As Integer = 441 * Duration \ 10
+        Dim chunkSize As Integer = samples * 4
+        ' Eleven Int32 fields written little-endian make the 44-byte PCM WAV header for 16-bit
+        ' stereo at 44100 Hz, 4 bytes per frame. The RIFF size is 36 + chunkSize, and the data
+        ' size is chunkSize.
+        Dim data() As Integer = New Integer() {&H46464952, 36 + chunkSize, &H45564157, &H20746D66, &H10, &H20001, 44100, 44100 * 4, &H100004, &H61746164, chunkSize}
+        Using stream As New IO.MemoryStream(44 + chunkSize)
+            Using wtr As New IO.BinaryWriter(stream)
+                For x = 0 To data.Length - 1
+                    wtr.Write(data(x))
+                Next
+                For i As Integer = 0 To samples - 1
+                    Dim sample As Short = CShort(audio * Math.Sin(t * i))
+                    wtr.Write(sample)
+                    ' The same sample goes to both channels, matching the 4-byte frame in the
+                    ' header.
+                    wtr.Write(sample)
+                Next
+                wtr.Flush()
+                stream.Seek(0, IO.SeekOrigin.Begin)
+
+                SP.Stream = stream
+                SP.Load()
+                SP.Play()
+                ' Play returns at once, so waiting here keeps the next symbol from starting before
+                ' this tone ends.
+                Sleep(Duration)
+            End Using
+        End Using
+    End Sub
+
+    'Sub Sleep in Loop
+    Public Sub Sleep(duration As Integer)
+        ' The wait is split into 10 ms steps so a cancel is seen within about 10 ms, not after the
+        ' whole wait.
+        Dim sleepfor As Integer
+        Dim overAllCycles As Integer = CInt(duration / 10)
+        sleepfor = duration Mod 10
+        For i As Integer = 1 To overAllCycles
+            If PlaySound.CancellationPending = False Then
+                System.Threading.Thread.Sleep(10)
+            Else
+                SP.Stream = Nothing
+                Exit Sub
+            End If
+        Next
+        If sleepfor <> 0 Then
+            System.Threading.Thread.Sleep(sleepfor)
+        End If
+    End Sub
+End Class
