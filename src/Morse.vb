@@ -285,7 +285,7 @@ Public Class Morse
         ' The wait is split into 10 ms steps so a cancel is seen within about 10 ms, not after the
         ' whole wait.
         Dim sleepfor As Integer
-        Dim overAllCycles As Integer = CInt(duration / 10)
+        Dim overAllCycles As Integer = duration \ 10
         sleepfor = duration Mod 10
         For i As Integer = 1 To overAllCycles
             If PlaySound.CancellationPending = False Then
