@@ -163,16 +163,16 @@ Public Class Morse
                 Select Case MorseText(i)
                     Case "."
                         Beep(Volume * 10, Frequency, DotTime)
-                        ' Every dot and dash is followed by one dot of silence. "/" and " " add 3
-                        ' and 7 dots on top of it.
+                        ' Every dot and dash is followed by one dot of silence. "/" and " " add 2
+                        ' and 6 dots on top of it, making 3 between letters and 7 between words.
                         Sleep(DotTime)
                     Case "-"
                         Beep(Volume * 10, Frequency, DotTime * 3)
                         Sleep(DotTime)
                     Case "/"
-                        Sleep(DotTime * 3)
+                        Sleep(DotTime * 2)
                     Case " "
-                        Sleep(DotTime * 7)
+                        Sleep(DotTime * 6)
                 End Select
             Else
                 e.Cancel = True
