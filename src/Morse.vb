@@ -179,6 +179,8 @@ Public Class Morse
                 Exit For
             End If
         Next
+        ' A Pause or Stop during the last symbol is a cancel too, not a natural finish.
+        e.Cancel = PlaySound.CancellationPending
     End Sub
 
     'Reset Button Status
