@@ -233,6 +233,8 @@ Public Class Morse
         Dim remo() As Char = "/"
         Morse = Morse.TrimEnd(remo)
         MorseText = Morse
+        ' New code plays from its start, even after a Pause.
+        Counter = 0
         ' MorseText keeps the compact form for playback. For example, "HI YO" is stored as
         ' "..../.. -.--/---", and only the displayed text gets wider gaps.
         Morse = Morse.Replace(" ", "    ")

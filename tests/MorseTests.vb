@@ -104,7 +104,7 @@ Public Class MorseTests
     End Sub
 
     <Fact>
-    Public Sub PauseThenPlayResumesWhereItStopped()
+    Public Sub PauseThenPlayResumesWhereItStoppedAndNewCodeStartsOver()
         Convert("SOS")
         Click("btnPlay")
         WaitFor(Function() Window.Counter >= 3)
@@ -118,6 +118,16 @@ Public Class MorseTests
         Assert.True(Window.Counter >= kept)
         Assert.True(WaitFor(Function() Completions = 2))
         Assert.Equal(0, Window.Counter)
+
+        ' Code converted during a Pause plays from its start.
+        Click("btnPlay")
+        WaitFor(Function() Window.Counter >= 3)
+        Click("btnPause")
+        Assert.True(WaitFor(Function() Not Worker.IsBusy))
+        Convert("EE")
+        Click("btnPlay")
+        Assert.True(WaitFor(Function() Window.Counter = 1))
+        Assert.True(WaitFor(Function() Completions = 4))
     End Sub
 
     <Fact>
