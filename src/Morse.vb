@@ -224,8 +224,9 @@ Public Class Morse
                 End If
 
             Catch ex As Exception
-                ' A character with no entry in a ends conversion. MorseText then keeps its earlier
-                ' value.
+                ' A character with no entry in a ends conversion. The earlier code is dropped too, so
+                ' Play asks for a new conversion.
+                MorseText = Nothing
                 MessageBox.Show("Invalid Input!", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Return ""
             End Try
