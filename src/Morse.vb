@@ -106,7 +106,7 @@ Public Class Morse
         Frequency = CInt(numFreq.Value)
     End Sub
 
-    Private Sub numTime_ValueChanged(sender As Object, e As EventArgs) Handles numDotTime.ValueChanged
+    Private Sub numDotTime_ValueChanged(sender As Object, e As EventArgs) Handles numDotTime.ValueChanged
         DotTime = CInt(numDotTime.Value)
     End Sub
 
@@ -120,7 +120,7 @@ Public Class Morse
     End Sub
 
     'Button Play Sound
-    Private Sub Play_Click(sender As Object, e As EventArgs) Handles btnPlay.Click
+    Private Sub btnPlay_Click(sender As Object, e As EventArgs) Handles btnPlay.Click
         If MorseText Is Nothing Then
             MessageBox.Show("Please Convert Text", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Else
