@@ -208,18 +208,15 @@ Public Class Morse
     'Function convert text to Morse Code
     Private Function Convert(text As String) As String
         Dim Morse As String = ""
-        Dim Letter As Integer
         Dim Character As Char
         For Each Character In text
             Try
-                If CStr(Character) = " " Then
+                If Character = " "c Then
                     ' The trailing letter separator is dropped so that a word gap is only " ".
-                    Dim remov() As Char = "/"
-                    Morse = Morse.TrimEnd(remov)
+                    Morse = Morse.TrimEnd("/"c)
                     Morse &= " "
                 Else
-                    Morse &= MorseCodes( _
-                    Asc(Character))
+                    Morse &= MorseCodes(Asc(Character))
                     Morse &= "/"
                 End If
 
@@ -231,8 +228,7 @@ Public Class Morse
                 Return ""
             End Try
         Next
-        Dim remo() As Char = "/"
-        Morse = Morse.TrimEnd(remo)
+        Morse = Morse.TrimEnd("/"c)
         MorseText = Morse
         ' New code plays from its start, even after a Pause.
         Counter = 0
