@@ -243,10 +243,10 @@ Public Class Morse
     Private Sub Beep(Amplitude As Integer, Frequency As Integer, Duration As Integer)
         ' Amplitude is Volume*10, so 0..1000. For example, 500 gives a peak of 16383 and 1000
         ' gives 32767, the Short maximum. Volume 0 gives a constant -1, which is silent.
-        Dim audio As Double = Amplitude * 32768.0 / 1000 - 1
+        Dim peak As Double = Amplitude * 32768.0 / 1000 - 1
         Dim twopi As Double = 2 * Math.PI
-        ' This is the phase step per sample. At 600 Hz it is about 0.0855 rad.
-        Dim t As Double = twopi * Frequency / 44100
+        ' At 600 Hz the phase step per sample is about 0.0855 rad.
+        Dim phaseStep As Double = twopi * Frequency / 44100
         Dim x As Integer
         ' This gives 44.1 samples per ms. For example, Duration 60 gives 2646 samples, and
         ' chunkSize is then 10584 bytes.
@@ -262,7 +262,7 @@ Public Class Morse
                     wtr.Write(data(x))
                 Next
                 For i As Integer = 0 To samples - 1
-                    Dim sample As Short = CShort(audio * Math.Sin(t * i))
+                    Dim sample As Short = CShort(peak * Math.Sin(phaseStep * i))
                     wtr.Write(sample)
                     ' The same sample goes to both channels, matching the 4-byte frame in the
                     ' header.
